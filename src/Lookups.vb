@@ -180,7 +180,7 @@ Module Lookups
                 FindAreaType = "Div"
             Case "BAL22", "BAL23", "BAL24", "BAL25", "BAL26", "BAL27", "BAL28", "BAL28-2", _
         "BAL28.1", "BAL28.2", "BAL29", "BAL30", "BAL31", "BAL32", "NAFO1", _
-        "NAFO2", "IIAI", "IIAX", "IIIAE", "IIIAK", "IIIAN", "IIIAS", "IVAE", _
+        "NAFO2", "IIA1", "IIAX", "IIIAE", "IIIAK", "IIIAN", "IIIAS", "IVAE", _
         "IVAW", "IVBE", "IVBW", "VB1", "VB2", "VIAN", "VIAS", "VIIAN", _
         "VIIAS", "VIIICE", "VIIICW", "IXACN", "IXACS", "IXAN", "IXAS", "IXASA", "IXASC"
                 FindAreaType = "SubDiv"

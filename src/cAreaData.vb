@@ -663,7 +663,7 @@ Public Class cAreaData
     End Property
     Public Sub DisplayData()
         Dim docform As New frmDetail
-
+        docform.Populate(Me)
         docform.Show()
 
     End Sub

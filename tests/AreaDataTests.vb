@@ -94,6 +94,7 @@ Public Class AreaDataTests
         Dim season As cSeasonData = Loaded(Edited("Landings", 4, 9, "VIIa - North"))(1)
         Assert.Equal("VIIaN", season.Area)
         Assert.Equal("SubDiv", season.AreaType)
+        Assert.Equal("SubDiv", Loaded(Edited("Landings", 4, 9, "IIa1"))(1).AreaType)
         season = Loaded(Edited("Landings", 4, 9, "Atlantis"))(1)
         Assert.Equal("XXAreaXX", season.Area)
         Assert.Equal("XXAreaTypeXX", season.AreaType)

@@ -18,6 +18,16 @@ Public Class DetailTests
     End Sub
 
     <Fact>
+    Public Sub DisplayDataOpensTheDialogFilledWithThatSeason()
+        Loaded(Landings())(1).DisplayData()
+        Dim form As frmDetail = Application.OpenForms.OfType(Of frmDetail)().Single()
+        Assert.Equal(5, form.lvDetails.Items.Count)
+        Assert.Equal({"1", 150.5.ToString(), 0.15.ToString(), "25"}, Texts(form.lvDetails.Items(1)))
+        form.Close()
+        Assert.Empty(Application.OpenForms.OfType(Of frmDetail)())
+    End Sub
+
+    <Fact>
     Public Sub PopulateOnALengthSheetHeadsTheClassesLenAndDoesNotStackRows()
         Dim form As New frmDetail
         Dim season As cSeasonData = Loaded(Edited("Landings", 11, 2, "Length"))(1)
