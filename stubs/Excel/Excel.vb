@@ -18,7 +18,6 @@ Namespace Microsoft.Office.Interop.Excel
             Dim text As String = Regex.Replace(IO.File.ReadAllText(path), "^\r?$", ",", RegexOptions.Multiline)
             Using parser As New TextFieldParser(New IO.StringReader(text))
                 parser.SetDelimiters(",")
-                parser.HasFieldsEnclosedInQuotes = True
                 parser.TrimWhiteSpace = False
                 Do While Not parser.EndOfData
                     Dim fields As String() = parser.ReadFields()
