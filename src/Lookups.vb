@@ -130,7 +130,7 @@ Module Lookups
                 FindSpeciesCode = "SFS"
             Case "SKX", "ELASMOBRANCHII"
                 FindSpeciesCode = "SKX"
-            Case "SOL", "SOLEA SOLES", "BLACK SOLE"
+            Case "SOL", "SOLEA SOLEA", "BLACK SOLE"
                 FindSpeciesCode = "SOL"
             Case "SPR", "SPRATTUS SPRATTUS", "SPRAT"
                 FindSpeciesCode = "SPR"

@@ -161,11 +161,11 @@ Public Class cAreaData
                         lngCol = lngCol + 1
                     End If
                 Loop
-                mintNumSeasons = SeasonNames.GetUpperBound(0) + 1
+                mintNumSeasons = lngCol - 1
                 ' From here lngCol is 0-based, so season k reads counts from column 3k+3, mean
                 ' lengths from 3k+4 and mean weights from 3k+5. For example, the first season uses
                 ' columns C, D and E, and the second uses F, G and H.
-                For lngCol = 0 To SeasonNames.GetUpperBound(0)
+                For lngCol = 0 To mintNumSeasons - 1
                     mSeasons(lngCol) = New cSeasonData
                     mSeasons(lngCol).Country = mstrCountryName
                     mSeasons(lngCol).Year = mintYear
@@ -295,10 +295,13 @@ Public Class cAreaData
                         mSeasons(lngCol).Sampled = rng.Value > 0
                     End If
                     ' This check runs after the plus-group check, so when this cell is numeric its
-                    ' result replaces the one taken from below the plus group.
-                    rng = sht.Cells(lngRow2 - 2, 3 * lngCol + 4)
-                    If Not IsNothing(rng) AndAlso IsNumeric(rng.Value) Then
-                        mSeasons(lngCol).Sampled = rng.Value > 0
+                    ' result replaces the one taken from below the plus group. Without an Official
+                    ' Catch row there is no such cell, and the plus-group result stands.
+                    If lngRow2 > 2 Then
+                        rng = sht.Cells(lngRow2 - 2, 3 * lngCol + 4)
+                        If Not IsNothing(rng) AndAlso IsNumeric(rng.Value) Then
+                            mSeasons(lngCol).Sampled = rng.Value > 0
+                        End If
                     End If
                     If mSeasons(lngCol).Sampled Then
                         ' lngRow still holds the WG Catch hit here, so the sample labels must come
@@ -623,7 +626,7 @@ Public Class cAreaData
                     Return "SFS"
                 Case "SKX", "ELASMOBRANCHII"
                     Return "SKX"
-                Case "SOL", "SOLEA SOLES", "BLACK SOLE"
+                Case "SOL", "SOLEA SOLEA", "BLACK SOLE"
                     Return "SOL"
                 Case "SPR", "SPRATTUS SPRATTUS", "SPRAT"
                     Return "SPR"

@@ -58,6 +58,7 @@ Public Class AreaDataTests
         Assert.Equal("X", area(2).SeasonTypeAbbrev)
         Assert.Equal("XUnknownSeasonTypeX", area(2).SeasonTypeName)
         Assert.Equal(3, Loaded(Edited("Landings", 8, 9, "Quarter 3")).NumSeasons)
+        Assert.Equal(0, Loaded(Edited("Landings", 8, 3, "All year")).NumSeasons)
     End Sub
 
     <Fact>
@@ -78,6 +79,9 @@ Public Class AreaDataTests
         Assert.False(season.Sampled)
         Assert.Equal(999, season.PlusGroup)
         Assert.True(Loaded(Edited("Landings", 23, 7, 2))(2).Sampled)
+        season = Loaded(Edited("Landings", 25, 1, "Catch"))(1)
+        Assert.True(season.Sampled)
+        Assert.Equal({0.0, 2}, {season.OfficialCatch, season.Unallocated})
     End Sub
 
     <Fact>
@@ -127,7 +131,7 @@ Public Class AreaDataTests
             Assert.Equal(country.Value, area.CountryCode)
         Next
         Dim species As New Dictionary(Of String, String) From {
-            {"haddock", "HAD"}, {"Sepiidae,Sepiolidae", "CTL"}, {"Loliginidae, Ommastrephidae", "SQU"},
+            {"haddock", "HAD"}, {"Solea solea", "SOL"}, {"Sepiidae,Sepiolidae", "CTL"}, {"Loliginidae, Ommastrephidae", "SQU"},
             {"COD ", "XXSpeciesXX"}, {"Kraken", "XXSpeciesXX"}}
         For Each name As KeyValuePair(Of String, String) In species
             area.Species = name.Key
