@@ -40,10 +40,10 @@ Public Class cAreaData
         Dim blnLastFound As Boolean
         Dim blnFound As Boolean
         Dim lngRow As Integer
-        Dim lngRow2 As Integer
+        Dim lngOfficialCatchRow As Integer
         Dim lngCol As Integer
         Dim lngClassRow As Integer
-        Dim strEffort As String
+        Dim strAreaCode As String
         Dim strSeasonType As String
         Dim strFleetName As String
         Dim SeasonNames(0) As String
@@ -66,16 +66,16 @@ Public Class cAreaData
         If Not IsNothing(rng.Value) Then
             ' The area text is packed before lookup. For example, "North Sea - Central" becomes
             ' "NORTHSEA-CENTRAL", then "NORTHSEACENTRAL", then "NORTHSEAC", and finally "NSEAC".
-            strEffort = CStr(rng.Value).ToUpper.Replace(" ", "")
-            strEffort = strEffort.Replace("-", "")
-            strEffort = strEffort.Replace("CENTRAL", "C")
-            strEffort = strEffort.Replace("NORTH", "N")
-            strEffort = strEffort.Replace("SOUTH", "S")
-            strEffort = strEffort.Replace("WEST", "W")
-            strEffort = strEffort.Replace("EAST", "E")
-            strEffort = strEffort.Replace("DISCARDS", "")
-            mstrAreaType = Lookups.FindAreaType(strEffort.ToUpper)
-            mstrArea = Lookups.FindArea(strEffort.ToUpper)
+            strAreaCode = CStr(rng.Value).ToUpper.Replace(" ", "")
+            strAreaCode = strAreaCode.Replace("-", "")
+            strAreaCode = strAreaCode.Replace("CENTRAL", "C")
+            strAreaCode = strAreaCode.Replace("NORTH", "N")
+            strAreaCode = strAreaCode.Replace("SOUTH", "S")
+            strAreaCode = strAreaCode.Replace("WEST", "W")
+            strAreaCode = strAreaCode.Replace("EAST", "E")
+            strAreaCode = strAreaCode.Replace("DISCARDS", "")
+            mstrAreaType = Lookups.FindAreaType(strAreaCode.ToUpper)
+            mstrArea = Lookups.FindArea(strAreaCode.ToUpper)
             'Species
             rng = sht.Cells(5, 3)
             mstrSpecies = rng.Value
@@ -243,7 +243,7 @@ Public Class cAreaData
                     lngRow = Lookups.FindExcelRow("Official Catch (t)", sht, 25)
                     ' The Official Catch row is kept because the second sampled check reads the
                     ' row two above it.
-                    lngRow2 = lngRow
+                    lngOfficialCatchRow = lngRow
                     If lngRow > 0 Then
                         rng = sht.Cells(lngRow, (3 * lngCol + 4))
                         If Not IsNothing(rng) AndAlso IsNumeric(rng.Value) Then
@@ -297,8 +297,8 @@ Public Class cAreaData
                     ' This check runs after the plus-group check, so when this cell is numeric its
                     ' result replaces the one taken from below the plus group. Without an Official
                     ' Catch row there is no such cell, and the plus-group result stands.
-                    If lngRow2 > 2 Then
-                        rng = sht.Cells(lngRow2 - 2, 3 * lngCol + 4)
+                    If lngOfficialCatchRow > 2 Then
+                        rng = sht.Cells(lngOfficialCatchRow - 2, 3 * lngCol + 4)
                         If Not IsNothing(rng) AndAlso IsNumeric(rng.Value) Then
                             mSeasons(lngCol).Sampled = rng.Value > 0
                         End If
